@@ -114,9 +114,9 @@ Public Module CommonFunctions
     ''' </summary>
     Function IsNetworkAvailable() As Boolean
         Try
-            ' Attempt a ping to a reliable host
+            ' Attempt a ping to a reliable host, named by the PingHost setting in App.config
             Dim ping As New Ping()
-            Dim pingReply As PingReply = ping.Send("8.8.8.8") ' Google's public DNS server
+            Dim pingReply As PingReply = ping.Send(Configuration.ConfigurationManager.AppSettings("PingHost"))
 
             Return pingReply.Status = System.Net.NetworkInformation.IPStatus.Success ' Return true if ping is successful
         Catch ex As Exception

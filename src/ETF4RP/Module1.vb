@@ -169,7 +169,7 @@ Public Module Module1
         Dim barcodeCommand As Byte() = {&H1D, &H6B, barcodeType}
 
         ' Concatenating arrays using LINQ Concat method
-        barcodeCommand = barcodeCommand.Concat(Text.Encoding.ASCII.GetBytes(barcodeData)).Concat({0}).ToArray()
+        barcodeCommand = barcodeCommand.Concat(System.Text.Encoding.ASCII.GetBytes(barcodeData)).Concat({0}).ToArray()
 
         SendCommand(hPrinter, barcodeCommand)
     End Sub
@@ -410,7 +410,7 @@ Public Module Module1
                                     ' Encoding.Default is the system ANSI code page, so characters
                                     ' it cannot represent are replaced before they reach the
                                     ' printer. CR LF ends the printed line.
-                                    Dim resultBytes As Byte() = Text.Encoding.Default.GetBytes(textToPrint & vbCrLf)
+                                    Dim resultBytes As Byte() = System.Text.Encoding.Default.GetBytes(textToPrint & vbCrLf)
                                     Dim pUnmanagedBytes As IntPtr = Marshal.AllocHGlobal(resultBytes.Length)
                                     Marshal.Copy(resultBytes, 0, pUnmanagedBytes, resultBytes.Length)
                                     Dim dwBytesWritten As Integer = 0

@@ -626,7 +626,7 @@ Public Class SpecialOptionsForm
 
         Try
             ' Set the error correction level and options
-            Dim options As New QrCode.QrCodeEncodingOptions()
+            Dim options As New ZXing.QrCode.QrCodeEncodingOptions()
             ' The QR bitmap is sized to the preview box, so the box must be laid out before this
             ' is called.
             options.Height = pBoxQC.Height
@@ -634,13 +634,13 @@ Public Class SpecialOptionsForm
             ' An ECC text other than L, M, Q or H leaves the library's default error correction.
             Select Case selectedECC
                 Case "L"
-                    options.ErrorCorrection = QrCode.Internal.ErrorCorrectionLevel.L
+                    options.ErrorCorrection = ZXing.QrCode.Internal.ErrorCorrectionLevel.L
                 Case "M"
-                    options.ErrorCorrection = QrCode.Internal.ErrorCorrectionLevel.M
+                    options.ErrorCorrection = ZXing.QrCode.Internal.ErrorCorrectionLevel.M
                 Case "Q"
-                    options.ErrorCorrection = QrCode.Internal.ErrorCorrectionLevel.Q
+                    options.ErrorCorrection = ZXing.QrCode.Internal.ErrorCorrectionLevel.Q
                 Case "H"
-                    options.ErrorCorrection = QrCode.Internal.ErrorCorrectionLevel.H
+                    options.ErrorCorrection = ZXing.QrCode.Internal.ErrorCorrectionLevel.H
             End Select
 
             ' Set writer properties
