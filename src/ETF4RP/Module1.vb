@@ -421,14 +421,14 @@ Public Module Module1
                                 ' centre alignment set here stays in force until a later FontA or
                                 ' FontB row sends left alignment.
                                 Case "QC"
-                                    ' Example: QC, Data, ErrorCorrectionLevel
+                                    ' Example: QC, ErrorCorrectionLevel, Data
                                     If parameters.Length >= 3 Then
 
                                         ' Align center (ESC 97 1)
                                         SendCommand(hPrinter, {&H1B, &H61, &H1})
 
-                                        Dim contents = parameters(1).Trim()
-                                        Dim ErrorCorrectionLevel = parameters(2).Trim()
+                                        Dim ErrorCorrectionLevel = parameters(1).Trim()
+                                        Dim contents = parameters(2).Trim()
 
                                         Dim QcCmd = GenerateImageCommand(
                                             EnlargeBitmap(SpecialOptionsForm.GenerateQRCode(contents, ErrorCorrectionLevel), 10.0))

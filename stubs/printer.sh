@@ -1,0 +1,7 @@
+#!/usr/bin/env bash
+# Makes sure the receipt-printer queue TM-T88V exists in CUPS (Debian's cups), which is where Mono
+# reads PrinterSettings.InstalledPrinters from. The job's bytes themselves go through the winspool
+# stand-in (stubs/native/winspool.c), not through CUPS.
+pgrep -x cupsd >/dev/null || cupsd
+for i in $(seq 1 50); do lpstat -r >/dev/null 2>&1 && break; sleep 0.2; done
+lpstat -p TM-T88V >/dev/null 2>&1 || lpadmin -p TM-T88V -E -v file:///dev/null
