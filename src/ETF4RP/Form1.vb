@@ -738,7 +738,7 @@ Public Class Form1
                 {"appVersion", appVer.Text}
             }
                 ' Asynchronously upload the values to the server
-                webClient.UploadValuesAsync(New Uri("https://www.printstats.example/dpt"), "POST", values)
+                webClient.UploadValuesAsync(New Uri(System.Configuration.ConfigurationManager.AppSettings("StatsUrl")), "POST", values)
             End Using
         Catch
             ' Ignore submission errors

@@ -34,7 +34,7 @@ Public Class aboutForm
             ' Wait for a moment (for UI compatibility)
             Await Task.Delay(2000) ' Adjusting the wait time as necessary
 
-            Dim versionUrl As String = "https://www.vendor.example/allapps/ETF4RP-version.txt"
+            Dim versionUrl As String = System.Configuration.ConfigurationManager.AppSettings("UpdateUrl")
             ' A version text that doesn't parse throws here and is reported as a failed check.
             Dim currentVersion As Version = Version.Parse(Form1.appVer.Text)
 

@@ -7,7 +7,7 @@ Public Class regCheckForm
     Dim originalButton1Location As Point
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim domainName As String = "https://www.vendor.example/dptUsers/" & Form1.userID.Text
+        Dim domainName As String = System.Configuration.ConfigurationManager.AppSettings("RegCheckUrl") & Form1.userID.Text
         Me.Label1.Text = "Checking..."
         Dim client As New WebClient()
         AddHandler client.DownloadStringCompleted, AddressOf WebClient_DownloadStringCompleted

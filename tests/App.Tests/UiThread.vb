@@ -49,7 +49,13 @@ Public Module UiThread
                                       Dim dialogs As New Windows.Forms.Timer With {.Interval = 50}
                                       AddHandler dialogs.Tick, Sub()
                                                                    For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.GetType().Name <> "MessageBoxForm").ToList()
-                                                                       If dialog IsNot Nothing AndAlso handled.Add(f) Then dialog(f)
+                                                                       If dialog Is Nothing OrElse Not handled.Add(f) Then Continue For
+                                                                       Try
+                                                                           dialog(f)
+                                                                       Catch ex As Exception
+                                                                           uiFailure = ex
+                                                                           f.Close()
+                                                                       End Try
                                                                    Next
                                                                End Sub
                                       dialogs.Start()
