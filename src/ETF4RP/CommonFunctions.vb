@@ -125,11 +125,11 @@ Public Module CommonFunctions
     End Function
 
     ''' <summary>
-    ''' Splits only on CR LF and drops empty lines. Each line may measure up to 80 units, with Han
+    ''' Splits on CR LF or LF and drops empty lines. Each line may measure up to 80 units, with Han
     ''' characters counting 2: "abc" plus two Han characters measures 7.
     ''' </summary>
     Function IsLineLengthValid(inputText As String) As Boolean
-        Dim lines() As String = inputText.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+        Dim lines() As String = inputText.Split(New String() {vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
         For Each currentLine As String In lines
             Dim lineLength As Integer = CalculateLineLength(currentLine)
             If lineLength > 80 Then

@@ -61,6 +61,8 @@ Public Class Form1
         AddHandler TextBox6.MouseDown, AddressOf TextBox_MouseDown
         AddHandler TextBox1.MouseMove, AddressOf TextBox_MouseMove
         AddHandler TextBox6.MouseMove, AddressOf TextBox_MouseMove
+        AddHandler TextBox1.KeyPress, AddressOf TextBox1_KeyPress
+        AddHandler TextBox6.KeyPress, AddressOf TextBox6_KeyPress
         AddHandler TextBox1.MouseWheel, AddressOf SyncScrollHandler
         AddHandler TextBox6.MouseWheel, AddressOf SyncScrollHandler
         AddHandler linePanel.Paint, AddressOf LinePanel_Paint
