@@ -376,7 +376,7 @@ Public Class Form1
             ' Retrieve the ToolStripStatusLabel updates
             Dim statusLabel As ToolStripStatusLabel = TryCast(StatusStrip1.Items("statusLabelCurrentline"), ToolStripStatusLabel)
             If statusLabel IsNot Nothing Then
-                statusLabel.Text = $"Current line: {focusedBox.GetLineFromCharIndex(focusedBox.SelectionStart) + 1}"
+                statusLabel.Text = $"Current line: {GetCursorLineInTextBox(focusedBox)}"
             End If
         End If
     End Sub

@@ -77,7 +77,7 @@ Module ModuleSyncTextbox1n6
 
             Dim pointInTextBox As New Point(mousePos.X, mousePos.Y + scrollPos - textBox.AutoScrollOffset.Y)
             Dim charIndex As Integer = textBox.GetCharIndexFromPosition(pointInTextBox)
-            Dim lineIndex As Integer = textBox.GetLineFromCharIndex(charIndex)
+            Dim lineIndex As Integer = textBox.Text.Take(charIndex).Count(Function(c) c = ControlChars.Lf)
             If lineIndex >= 0 AndAlso lineIndex < textBox.Lines.Length Then
                 ' Calculate the Y coordinate of the line in the TextBox
                 Dim charIndexInLine As Integer = textBox.GetFirstCharIndexFromLine(lineIndex)
