@@ -74,6 +74,7 @@ Public Class SpecialOptionsForm
             labelSelectOption.Top = (panelRight.Height - labelSelectOption.Height) / 2
         ElseIf textBox6LineText.StartsWith("LS, ") Then
             rbLS.Checked = True
+            rbLS_Click(rbLS, EventArgs.Empty)
             If String.IsNullOrEmpty(cmbLs.Text) Then
                 cmbLs.Text = Form1.CmbLineSpacing.Text
             End If
@@ -97,9 +98,9 @@ Public Class SpecialOptionsForm
                 End If
             End If
         ElseIf textBox6LineText.StartsWith("BC, ") Then
-            LoadBCFromTextBox6LineText()
+            rbBC_Click(rbBC, EventArgs.Empty)
         ElseIf textBox6LineText.StartsWith("QC, ") Then
-            LoadQCFromTextBox6LineText()
+            rbQC_Click(rbQC, EventArgs.Empty)
         End If
 
         ' This is cleared after it has been read, so the next opening falls back to the status bar

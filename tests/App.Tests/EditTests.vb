@@ -10,7 +10,7 @@ Public Class EditTests
 
     Private Shared Function PressKey(box As TextBox, key As Char) As KeyPressEventArgs
         Dim e As New KeyPressEventArgs(key)
-        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {e})
+        UiThread.Raise(box, "OnKeyPress", e)
         Return e
     End Function
 

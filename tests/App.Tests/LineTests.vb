@@ -1,41 +1,23 @@
 Public Class LineTests
 
-    Private Shared Sub ClickLabel(label As Label)
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(label, {EventArgs.Empty})
-    End Sub
-
-    ''' <summary>
-    ''' Three content lines, editing finished, the caret on the given line of both boxes, and the
-    ''' status bar updated by the program's own timer.
-    ''' </summary>
-    Private Shared Function Prepare(content As String(), line As Integer) As ETF4RP.Form1
-        Dim form = UiThread.Restart(fresh:=True)
-        form.TextBox1.Lines = content
-        ClickLabel(form.LinkLabelEditing)
-        form.TextBox1.SelectionStart = form.TextBox1.GetFirstCharIndexFromLine(line - 1)
-        form.TextBox6.SelectionStart = form.TextBox6.GetFirstCharIndexFromLine(line - 1)
-        UiThread.Pump(200)
-        Return form
-    End Function
-
     <Fact>
     Public Sub StatusBarShowsTheCaretLine()
-        UiThread.Run(Sub() Assert.Equal("Current line: 2", Prepare({"one", "two", "three"}, 2).statusLabelCurrentline.Text))
+        UiThread.Run(Sub() Assert.Equal("Current line: 2", UiThread.FinishEditingAt({"one", "two", "three"}, 2).statusLabelCurrentline.Text))
     End Sub
 
     <Fact>
     Public Sub SettingsWindowOpensForTheClickedLineAndArrowsStep()
         Dim seen As New List(Of String)
         UiThread.Run(Sub()
-                         Dim form = Prepare({"one", "two", "three"}, 2)
+                         Dim form = UiThread.FinishEditingAt({"one", "two", "three"}, 2)
                          form.TextBox6_MouseClick(form.TextBox6, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
                          ' The arrows close the window and the main window's Timer2 opens the next one.
                          UiThread.Pump(500)
                      End Sub, dialog:=Sub(f)
                                           Dim settings = DirectCast(f, ETF4RP.SettingsForm)
                                           seen.Add(settings.LabelCurLineNumber.Text & ":" & settings.LabelCurLineText.Text)
-                                          If seen.Count = 1 Then ClickLabel(settings.LabelArrowRight)
-                                          If seen.Count = 2 Then ClickLabel(settings.LabelArrowLeft)
+                                          If seen.Count = 1 Then UiThread.Raise(settings.LabelArrowRight, "OnClick", EventArgs.Empty)
+                                          If seen.Count = 2 Then UiThread.Raise(settings.LabelArrowLeft, "OnClick", EventArgs.Empty)
                                           If seen.Count = 3 Then settings.Close()
                                       End Sub)
         Assert.Equal({"2:two", "3:three", "2:two"}, seen)
@@ -45,7 +27,7 @@ Public Class LineTests
     Public Sub SpecialOptionsWindowOpensForAnEmptyLine()
         Dim number As String = Nothing
         UiThread.Run(Sub()
-                         Dim form = Prepare({"one", "", "three"}, 2)
+                         Dim form = UiThread.FinishEditingAt({"one", "", "three"}, 2)
                          form.PopSettingsWindow()
                      End Sub, dialog:=Sub(f)
                                           number = DirectCast(f, ETF4RP.SpecialOptionsForm).LabelCurLineNumber.Text
@@ -57,7 +39,7 @@ Public Class LineTests
     <Fact>
     Public Sub HighlightAndNumberFollowTheLineUnderTheMouse()
         UiThread.Run(Sub()
-                         Dim form = Prepare({"one", "two", "three"}, 1)
+                         Dim form = UiThread.FinishEditingAt({"one", "two", "three"}, 1)
                          Dim box = form.TextBox1
                          Dim lineTwo = box.GetPositionFromCharIndex(box.GetFirstCharIndexFromLine(1))
                          ETF4RP.UpdateLinePosition(New Point(lineTwo.X + 2, lineTwo.Y + 2), form, box, form.linePanel, form.lineNumberPanel)

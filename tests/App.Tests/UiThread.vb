@@ -10,7 +10,15 @@ Public Module UiThread
     Private ReadOnly ready As New ManualResetEvent(False)
     Public ReadOnly Messages As New List(Of String)
     Private uiFailure As Exception
-    Public WorkDir As String
+    Private ReadOnly answered As New HashSet(Of Form)
+    Private workDirectory As String
+
+    Public ReadOnly Property WorkDir As String
+        Get
+            Start()
+            Return workDirectory
+        End Get
+    End Property
 
     Private Sub Start()
         If invoker IsNot Nothing Then Return
@@ -26,9 +34,9 @@ Public Module UiThread
         thread.IsBackground = True
         thread.Start()
         ready.WaitOne()
-        WorkDir = IO.Path.Combine(IO.Path.GetTempPath(), "etf4rp-tests-" & Guid.NewGuid().ToString("N"))
-        IO.Directory.CreateDirectory(WorkDir)
-        Environment.CurrentDirectory = WorkDir
+        workDirectory = IO.Path.Combine(IO.Path.GetTempPath(), "etf4rp-tests-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(workDirectory)
+        Environment.CurrentDirectory = workDirectory
     End Sub
 
     ''' <summary>
@@ -42,31 +50,37 @@ Public Module UiThread
         invoker.Invoke(New Action(Sub()
                                       Messages.Clear()
                                       uiFailure = Nothing
-                                      ' Two timers: one may wait in a dialog while the other answers its message box.
-                                      Dim closer As New Windows.Forms.Timer With {.Interval = 50}
-                                      AddHandler closer.Tick, Sub() CloseMessageBoxes(answer)
+                                      ' Timers of their own: one answers message boxes, and each dialog handed on gets a
+                                      ' new one that answers the dialogs it opens while it waits.
+                                      Dim timers As New List(Of Windows.Forms.Timer)
                                       Dim handled As New HashSet(Of Form)
-                                      Dim dialogs As New Windows.Forms.Timer With {.Interval = 50}
-                                      AddHandler dialogs.Tick, Sub()
-                                                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.GetType().Name <> "MessageBoxForm").ToList()
-                                                                       If dialog Is Nothing OrElse Not handled.Add(f) Then Continue For
-                                                                       Try
-                                                                           dialog(f)
-                                                                       Catch ex As Exception
-                                                                           uiFailure = ex
-                                                                           f.Close()
-                                                                       End Try
-                                                                   Next
-                                                               End Sub
-                                      dialogs.Start()
-                                      closer.Start()
+                                      Dim watch As Action(Of EventHandler) = Sub(tick)
+                                                                                 Dim timer As New Windows.Forms.Timer With {.Interval = 50}
+                                                                                 AddHandler timer.Tick, tick
+                                                                                 timers.Add(timer)
+                                                                                 timer.Start()
+                                                                             End Sub
+                                      Dim dialogs As EventHandler = Nothing
+                                      dialogs = Sub()
+                                                    For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.GetType().Name <> "MessageBoxForm").ToList()
+                                                        If dialog Is Nothing OrElse Not handled.Add(f) Then Continue For
+                                                        watch(dialogs)
+                                                        Try
+                                                            dialog(f)
+                                                        Catch ex As Exception
+                                                            uiFailure = ex
+                                                            f.Close()
+                                                        End Try
+                                                    Next
+                                                End Sub
+                                      watch(Sub() CloseMessageBoxes(answer))
+                                      watch(dialogs)
                                       Try
                                           action()
                                       Catch ex As Exception
                                           failure = ex
                                       Finally
-                                          closer.Stop()
-                                          dialogs.Stop()
+                                          timers.ForEach(Sub(t) t.Stop())
                                       End Try
                                       If failure Is Nothing Then failure = uiFailure
                                   End Sub))
@@ -87,7 +101,7 @@ Public Module UiThread
     Private Sub CloseMessageBoxes(answer As DialogResult)
         For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
             Dim text = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            Messages.Add(CStr(text?.GetValue(box)))
+            If answered.Add(box) Then Messages.Add(CStr(text?.GetValue(box)))
             If answer <> DialogResult.None Then box.DialogResult = answer Else box.Close()
         Next
     End Sub
@@ -111,5 +125,35 @@ Public Module UiThread
         Next
         If fresh Then IO.File.Delete("settings.dat")
         Return MainForm()
+    End Function
+
+    ''' <summary>
+    ''' Raises a control's event as the user's mouse or keyboard does, through its protected On...
+    ''' method (for example "OnClick" of a label, "OnMouseEnter" of a text box).
+    ''' </summary>
+    Public Sub Raise(target As Control, method As String, args As EventArgs)
+        target.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {args})
+    End Sub
+
+    ''' <summary>
+    ''' Some content lines, all "default", editing finished, the caret on the given line of both
+    ''' boxes, and the status bar updated by the program's own timer.
+    ''' </summary>
+    Public Function FinishEditingAt(content As String(), line As Integer) As ETF4RP.Form1
+        Dim form = Restart(fresh:=True)
+        form.TextBox1.Lines = content
+        form.TextBox6.Lines = content.Select(Function(c) "default").ToArray()
+        Raise(form.LinkLabelEditing, "OnClick", EventArgs.Empty)
+        form.TextBox1.SelectionStart = form.TextBox1.GetFirstCharIndexFromLine(line - 1)
+        form.TextBox6.SelectionStart = form.TextBox6.GetFirstCharIndexFromLine(line - 1)
+        Pump(200)
+        Return form
+    End Function
+
+    ''' <summary>
+    ''' Finds a control of a form by name, where the form keeps the field private.
+    ''' </summary>
+    Public Function Find(Of T As Control)(form As Control, name As String) As T
+        Return CType(form.Controls.Find(name, True)(0), T)
     End Function
 End Module
