@@ -3,5 +3,5 @@
 # reads PrinterSettings.InstalledPrinters from. The job's bytes themselves go through the winspool
 # stand-in (stubs/native/winspool.c), not through CUPS.
 pgrep -x cupsd >/dev/null || cupsd
-for i in $(seq 1 50); do lpstat -r >/dev/null 2>&1 && break; sleep 0.2; done
+for i in $(seq 1 50); do lpstat -r 2>/dev/null | grep -q "is running" && break; sleep 0.2; done
 lpstat -p TM-T88V >/dev/null 2>&1 || lpadmin -p TM-T88V -E -v file:///dev/null
