@@ -116,7 +116,7 @@ Public Module CommonFunctions
         Try
             ' Attempt a ping to a reliable host, named by the PingHost setting in App.config
             Dim ping As New Ping()
-            Dim pingReply As PingReply = ping.Send(Configuration.ConfigurationManager.AppSettings("PingHost"))
+            Dim pingReply As PingReply = ping.Send(System.Configuration.ConfigurationManager.AppSettings("PingHost"))
 
             Return pingReply.Status = System.Net.NetworkInformation.IPStatus.Success ' Return true if ping is successful
         Catch ex As Exception
