@@ -66,6 +66,9 @@ Public Module ModuleControlSettings
 
                 ' CmbPrinters is skipped during this pass because it was restored by text above.
                 TraverseLoadControls(form.Controls, settings)
+                ' Restoring TextBox1 makes its TextChanged rewrite TextBox6's lines, so the saved
+                ' settings go in again, whichever of the two boxes the pass reached first.
+                If settings.TextBoxSettings.ContainsKey("TextBox6") Then SetControlValue(form, "TextBox6", settings.TextBoxSettings("TextBox6"))
             End Using
         Catch ex As Exception
             MessageBox.Show($"Error loading settings: {ex.Message}", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -10,7 +10,12 @@ Public Class StartTests
                          Assert.Equal("1", form.CmbLineSpacing.Text)
 
                          form.tbMarginLeft.Text = "7"
-                         Assert.Equal("7", UiThread.Restart(fresh:=False).tbMarginLeft.Text)
+                         form.TextBox1.Lines = {"one", "two", "three"}
+                         form.TextBox6.Lines = {"FontA, Wide", "default", "FontB, Bold"}
+                         form = UiThread.Restart(fresh:=False)
+                         Assert.Equal("7", form.tbMarginLeft.Text)
+                         Assert.Equal({"one", "two", "three"}, form.TextBox1.Lines)
+                         Assert.Equal({"FontA, Wide", "default", "FontB, Bold"}, form.TextBox6.Lines)
                      End Sub)
     End Sub
 
