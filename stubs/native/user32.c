@@ -1,40 +1,73 @@
 /* Stand-in for the Windows user32.dll calls that the program makes (Form1, NativeMethods,
  * ModuleSyncTextbox1n6), so that they run under Mono, mapped by the dllmap in src/App.config.
- * It draws nothing: SetScrollPos records the position per window handle and bar and returns the
- * previous one, GetScrollPos returns the recorded one, GetDlgItem and SendMessage answer 0. */
+ * Under Mono a TextBox's scroll bars are its own (TextBoxBase's vscroll and hscroll, Value in
+ * pixels), and these calls work on them through the Mono embedding API of the running mono:
+ * GetScrollPos reads a bar's position, SetScrollPos moves it within its range and returns the
+ * previous one, and WM_VSCROLL / WM_HSCROLL with SB_THUMBPOSITION scroll to wParam's high word.
+ * A handle that is no text box, GetDlgItem and other messages answer 0. */
 #include <stdint.h>
+#include <mono/metadata/class.h>
+#include <mono/metadata/image.h>
+#include <mono/metadata/object.h>
 
-#define MAX_BARS 256
+#define SB_HORZ 0
+#define SB_VERT 1
+#define WM_HSCROLL 0x114
+#define WM_VSCROLL 0x115
+#define SB_THUMBPOSITION 4
 
-static struct { intptr_t hwnd; int bar; int pos; } bars[MAX_BARS];
-static int used;
+static MonoClass *textBoxBase, *scrollBar;
+static MonoMethod *fromHandle;
 
-static int find(intptr_t hwnd, int bar, int add)
+/* The text box's own bar (SB_VERT or SB_HORZ) for a window handle, or NULL. */
+static MonoObject *bar_of(intptr_t hwnd, int bar)
 {
-    for (int i = 0; i < used; i++)
-        if (bars[i].hwnd == hwnd && bars[i].bar == bar)
-            return i;
-    if (!add)
-        return -1;
-    int i = used < MAX_BARS ? used++ : MAX_BARS - 1;
-    bars[i].hwnd = hwnd;
-    bars[i].bar = bar;
-    bars[i].pos = 0;
-    return i;
+    MonoObject *exc = NULL, *control, *found = NULL;
+    if (!fromHandle) {
+        MonoImage *forms = mono_image_loaded("System.Windows.Forms");
+        if (!forms)
+            return NULL;
+        textBoxBase = mono_class_from_name(forms, "System.Windows.Forms", "TextBoxBase");
+        scrollBar = mono_class_from_name(forms, "System.Windows.Forms", "ScrollBar");
+        fromHandle = mono_class_get_method_from_name(
+            mono_class_from_name(forms, "System.Windows.Forms", "Control"), "FromHandle", 1);
+    }
+    void *args[] = { &hwnd };
+    control = mono_runtime_invoke(fromHandle, NULL, args, &exc);
+    if (exc || !control || !mono_object_isinst(control, textBoxBase))
+        return NULL;
+    mono_field_get_value(control,
+        mono_class_get_field_from_name(textBoxBase, bar == SB_VERT ? "vscroll" : "hscroll"), &found);
+    return found;
+}
+
+static int get(MonoObject *bar, const char *property)
+{
+    MonoObject *exc = NULL;
+    MonoObject *value = mono_property_get_value(
+        mono_class_get_property_from_name(scrollBar, property), bar, NULL, &exc);
+    return exc || !value ? 0 : *(int *)mono_object_unbox(value);
 }
 
 int GetScrollPos(intptr_t hwnd, int bar)
 {
-    int i = find(hwnd, bar, 0);
-    return i < 0 ? 0 : bars[i].pos;
+    MonoObject *sb = bar_of(hwnd, bar);
+    return sb ? get(sb, "Value") : 0;
 }
 
 int SetScrollPos(intptr_t hwnd, int bar, int pos, int redraw)
 {
     (void)redraw;
-    int i = find(hwnd, bar, 1);
-    int previous = bars[i].pos;
-    bars[i].pos = pos;
+    MonoObject *exc = NULL, *sb = bar_of(hwnd, bar);
+    if (!sb)
+        return 0;
+    int previous = get(sb, "Value");
+    /* As on Windows, the last position shows the bar's last page. */
+    int last = get(sb, "Maximum") - get(sb, "LargeChange") + 1, first = get(sb, "Minimum");
+    pos = pos > last ? last : pos;
+    pos = pos < first ? first : pos;
+    void *args[] = { &pos };
+    mono_property_set_value(mono_class_get_property_from_name(scrollBar, "Value"), sb, args, &exc);
     return previous;
 }
 
@@ -46,6 +79,8 @@ intptr_t GetDlgItem(intptr_t dialog, int id)
 
 intptr_t SendMessage(intptr_t hwnd, int msg, intptr_t wparam, intptr_t lparam)
 {
-    (void)hwnd; (void)msg; (void)wparam; (void)lparam;
+    (void)lparam;
+    if ((msg == WM_VSCROLL || msg == WM_HSCROLL) && (wparam & 0xFFFF) == SB_THUMBPOSITION)
+        SetScrollPos(hwnd, msg == WM_VSCROLL ? SB_VERT : SB_HORZ, (int)(((uint32_t)wparam >> 16) & 0xFFFF), 1);
     return 0;
 }

@@ -87,9 +87,12 @@ Public Class MainWindowTests
                          UiThread.Pump(100)
                          Assert.Equal(ScrollBars.Vertical, form.TextBox1.ScrollBars)
 
-                         ETF4RP.NativeMethods.SetScrollPos(form.TextBox1.Handle, ETF4RP.NativeMethods.SB_VERT, 7, True)
+                         ' Typing past the bottom scrolls the content box; the settings box follows.
+                         form.TextBox1.SelectionStart = form.TextBox1.TextLength
+                         form.TextBox1.ScrollToCaret()
                          ETF4RP.SyncScroll(form.TextBox1, EventArgs.Empty, form, form.TextBox1, form.TextBox6, form.linePanel, form.lineNumberPanel)
-                         Assert.Equal(7, ETF4RP.GetVScrollPos(form.TextBox6))
+                         Assert.InRange(ETF4RP.GetVScrollPos(form.TextBox1), 1, Integer.MaxValue)
+                         Assert.Equal(ETF4RP.GetVScrollPos(form.TextBox1), ETF4RP.GetVScrollPos(form.TextBox6))
 
                          UiThread.Raise(form.tbMarginBottom, "OnMouseEnter", EventArgs.Empty)
                          Assert.Equal("Bottom", form.labelMarginTooltip.Text)
