@@ -33,6 +33,7 @@ Public Class Form1
     Private isTextChanging As Boolean = False
     Private isFormLoaded As Boolean = False
     Private lastText As String = ""
+    Private periodicCall As System.Threading.Timer
     <System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint:="SendMessage")>
     Private Shared Function SendMessage_SetRedraw(ByVal hWnd As IntPtr, ByVal msg As Integer, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Bool)> ByVal wParam As Boolean, ByVal lParam As IntPtr) As Integer
 
@@ -94,8 +95,9 @@ Public Class Form1
         ' one is generated only when it is empty.
         userID.Text = If(Not String.IsNullOrEmpty(userID.Text), userID.Text, GenerateRandomString())
 
-        ' Due time 1000 ms with period -1 fires TimerTick once on a thread-pool thread.
-        Dim periodicCall As System.Threading.Timer = New System.Threading.Timer(AddressOf TimerTick, Nothing, 1000, -1) ' Disable periodic calling
+        ' Due time 1000 ms with period -1 fires TimerTick once on a thread-pool thread. The field
+        ' keeps the timer referenced, so it is not collected before it fires.
+        periodicCall = New System.Threading.Timer(AddressOf TimerTick, Nothing, 1000, -1) ' Disable periodic calling
 
         isFormLoaded = True
         ' Matches isTextBox1Editing = True: the content box starts editable and the settings box
@@ -105,6 +107,9 @@ Public Class Form1
         ' Seeds the diff snapshot from TextBox1's current content, so the first edit is compared
         ' against it and not against an empty array.
         previousLines1 = TextBox1.Lines
+        ' The loaded (or empty) text is the first history entry, so undo can return to it.
+        UpdateHistory(TextBox1.Text)
+        lastText = TextBox1.Text
         linePanel.Visible = False
         lineNumberPanel.Visible = False
         InitializeMarginTooltips(Me)

@@ -4,13 +4,17 @@ Public Class MainWindowTests
     Public Sub HistoryUndoesAndRedoesTypingPausesAndKeepsFifty()
         UiThread.Run(Sub()
                          Dim form = UiThread.Restart(fresh:=True)
+                         Dim loaded = form.TextBox1.Text
                          form.TextBox1.Text = "one"
                          UiThread.Pump(1200)
                          form.TextBox1.Text = "two"
                          UiThread.Pump(1200)
-                         Assert.Equal("History: 1/50", form.statusLabelHistoryCount.Text)
+                         Assert.Equal("History: 2/50", form.statusLabelHistoryCount.Text)
                          form.btnUndo.PerformClick()
                          Assert.Equal("one", form.TextBox1.Text)
+                         form.btnUndo.PerformClick()
+                         Assert.Equal(loaded, form.TextBox1.Text)
+                         form.btnRedo.PerformClick()
                          form.btnRedo.PerformClick()
                          Assert.Equal("two", form.TextBox1.Text)
                          Assert.False(form.btnRedo.Enabled)
