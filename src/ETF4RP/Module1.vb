@@ -314,6 +314,7 @@ Public Module Module1
 
         ' Open the printer
         If OpenPrinter(Form1.CmbPrinters.Text, hPrinter, IntPtr.Zero) Then
+            Try
 
             ' Only the document name is set; it is the name the spooler shows for the job.
             Dim DOCINFO As New DOCINFO With {
@@ -345,8 +346,8 @@ Public Module Module1
                         End If
 
                         ' Only a row reading exactly "default", untrimmed and case-sensitive,
-                        ' takes both dropdown values. Other rows are split on commas, so no field,
-                        ' QR or barcode data included, can itself contain a comma.
+                        ' takes both dropdown values. Other rows are split on commas; QR and barcode
+                        ' data are joined back, so only they can themselves contain a comma.
                         Dim fontno As String = fontLines(row)
 
                         ' Initialize with default values from dropdowns if not provided in the Textbox6
@@ -428,7 +429,7 @@ Public Module Module1
                                         SendCommand(hPrinter, {&H1B, &H61, &H1})
 
                                         Dim ErrorCorrectionLevel = parameters(1).Trim()
-                                        Dim contents = parameters(2).Trim()
+                                        Dim contents = String.Join(",", parameters.Skip(2)).Trim()
 
                                         Dim QcCmd = GenerateImageCommand(
                                             EnlargeBitmap(SpecialOptionsForm.GenerateQRCode(contents, ErrorCorrectionLevel), 10.0))
@@ -437,24 +438,24 @@ Public Module Module1
                                     End If
 
                                 ' Fields are the type, then the data, then an optional size
-                                ' percentage.
+                                ' percentage, which is the last field when the data has commas.
                                 Case "BC"
                                     ' Example: BC, BarcodeType, "Data", ScaleFactor
                                     If parameters.Length >= 3 Then
                                         ' Align center (ESC 97 1)
                                         SendCommand(hPrinter, {&H1B, &H61, &H1})
 
-                                        Dim codeContents = parameters(2).Trim()
+                                        Dim codeContents = String.Join(",", parameters, 2, Math.Max(1, parameters.Length - 3)).Trim()
                                         Dim codeType = parameters(1).Trim()
 
                                         ' Add logic to handle the scale factor
                                         Dim scaleFactor As Single = 1.0
-                                        ' The fourth field is a percentage, so 150 gives 1.5.
+                                        ' The last field is a percentage, so 150 gives 1.5.
                                         ' Without that field 1.0 is used as is, and a field that
                                         ' does not parse gives 0. The resulting bitmap is then
                                         ' doubled.
                                         If parameters.Length >= 4 Then
-                                            Single.TryParse(parameters(3), scaleFactor)
+                                            Single.TryParse(parameters(parameters.Length - 1), scaleFactor)
                                             scaleFactor = scaleFactor / 100 ' Convert a percentage to scale factor
                                         End If
 
@@ -471,13 +472,17 @@ Public Module Module1
 
                                         ' Fields are an image path, resolved against the working
                                         ' directory when relative, and a scale percentage: 50
-                                        ' halves the image and 200 doubles it.
+                                        ' halves the image and 200 doubles it. Without the
+                                        ' percentage the image prints at 100.
                                         Dim image = parameters(1).Trim()
-                                        Dim scaleFactor As String = parameters(2).Trim()
+                                        Dim scaleFactor As String = If(parameters.Length >= 3, parameters(2).Trim(), "100")
 
-                                        Dim PicCmd = GenerateImageCommand(
-                                                EnlargeBitmap(New Bitmap(image), CDbl(scaleFactor) / 100.0))
-                                        SendCommand(hPrinter, PicCmd)
+                                        ' Disposing the loaded picture releases its file.
+                                        Using picture As New Bitmap(image)
+                                            Dim PicCmd = GenerateImageCommand(
+                                                EnlargeBitmap(picture, CDbl(scaleFactor) / 100.0))
+                                            SendCommand(hPrinter, PicCmd)
+                                        End Using
 
                                     End If
 
@@ -533,6 +538,9 @@ Public Module Module1
                         SendCommand(hPrinter, {&H1D, &H56, &H42, &H0})
                     End If
 
+                    ' Reset the printer (ESC @), while the document is still open
+                    SendCommand(hPrinter, {&H1B, &H40})
+
                     ' End the page
                     EndPagePrinter(hPrinter)
                 End If
@@ -541,8 +549,12 @@ Public Module Module1
                 EndDocPrinter(hPrinter)
             End If
 
-            ' Reset the printer (ESC @)
-            SendCommand(hPrinter, {&H1B, &H40})
+            Finally
+                ' A row that throws leaves the document open: end it (after the EndDocPrinter
+                ' above this call only fails), then release the printer handle.
+                EndDocPrinter(hPrinter)
+                ClosePrinter(hPrinter)
+            End Try
         End If
     End Sub
 

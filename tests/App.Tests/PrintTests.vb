@@ -67,7 +67,7 @@ Public Class PrintTests
         ' Reset; top margin 11 and bottom 0 feed nothing; left 5 mm is ESC $ 35 0; spacing 1 is ESC 3 60.
         Assert.Equal(Bytes(New Byte() {&H1B, &H40},
                            New Byte() {&H1B, &H61, 0, &H1B, &H24, 35, 0, &H1B, &H4D, 0, &H1D, &H21, &H10, &H1B, &H33, 60}, "Store" & vbCrLf,
-                           New Byte() {&H1B, &H61, 0, &H1B, &H24, 35, 0, &H1B, &H4D, 1, &H1D, &H21, 0, &H1B, &H47, 0, &H1B, &H33, 60}, "Date" & vbCrLf),
+                           New Byte() {&H1B, &H61, 0, &H1B, &H24, 35, 0, &H1B, &H4D, 1, &H1D, &H21, 0, &H1B, &H47, 0, &H1B, &H33, 60}, "Date" & vbCrLf, New Byte() {&H1B, &H40}),
                      job)
     End Sub
 
@@ -75,7 +75,7 @@ Public Class PrintTests
     Public Sub UnregisteredCopyPrintsTenRowsThenTheNotice()
         Dim lines = Enumerable.Range(1, 12).Select(Function(n) "row" & n)
         Dim settings = String.Join(vbCrLf, Enumerable.Repeat("default", 12))
-        Dim notice = Bytes(New Byte() {&H1D, &H21, 0, &H1B, &H47, 0, &H1D, &H42, &H33}, " Please register this software. " & vbCrLf, New Byte() {&H1B, &H61, 0})
+        Dim notice = Bytes(New Byte() {&H1D, &H21, 0, &H1B, &H47, 0, &H1D, &H42, &H33}, " Please register this software. " & vbCrLf, New Byte() {&H1B, &H61, 0, &H1B, &H40})
 
         Dim text = Encoding.UTF8.GetString(Print(String.Join(vbCrLf, lines), settings))
         Assert.Contains("row10" & vbCrLf, text)
@@ -89,8 +89,8 @@ Public Class PrintTests
 
     <Fact>
     Public Sub QrBarcodeAndPictureRowsPrintRasterImages()
-        Assert.Equal("Hello receipt", Decode(Raster(Print("", "QC, H, Hello receipt"))))
-        Assert.Equal("12345678", Decode(Raster(Print("", "BC, CODE_128, 12345678, 100"))))
+        Assert.Equal("Hello, receipt", Decode(Raster(Print("", "QC, H, Hello, receipt"))))
+        Assert.Equal("Shop, tel 5", Decode(Raster(Print("", "BC, CODE_128, Shop, tel 5, 100"))))
 
         Dim picture = IO.Path.Combine(UiThread.WorkDir, "logo.png")
         Using logo As New Bitmap(16, 4)
@@ -102,12 +102,13 @@ Public Class PrintTests
         Dim printed = Raster(Print("", "Pic, " & picture & ", 200"))
         Assert.Equal(New Size(32, 8), printed.Size)
         Assert.Equal(Color.Black.ToArgb(), printed.GetPixel(31, 7).ToArgb())
+        Assert.Equal(New Size(16, 4), Raster(Print("", "Pic, " & picture)).Size)
     End Sub
 
     <Fact>
     Public Sub CutPaperBoxEndsTheJobWithTheCut()
-        Dim cutCommand = New Byte() {&H1D, &H56, &H42, 0}
-        Assert.Equal(cutCommand, Print("a", "default", cut:=True).Skip(2).Reverse().Take(4).Reverse())
+        Dim cutCommand = New Byte() {&H1D, &H56, &H42, 0, &H1B, &H40}
+        Assert.Equal(cutCommand, Print("a", "default", cut:=True).Skip(2).Reverse().Take(6).Reverse())
         Assert.DoesNotContain(&H56, Print("a", "default"))
     End Sub
 
@@ -115,6 +116,13 @@ Public Class PrintTests
     Public Sub NoPrinterChosenSendsNothing()
         Assert.Null(Print("a", "default", choosePrinter:=False))
         Assert.Contains("Please select a printer.", UiThread.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub ARowThatFailsStillEndsTheJob()
+        Dim missing = IO.Path.Combine(UiThread.WorkDir, "missing.png")
+        Assert.ThrowsAny(Of Exception)(Sub() Print("a" & vbCrLf & vbCrLf & "b", "default" & vbCrLf & "Pic, " & missing & ", 100" & vbCrLf & "default"))
+        Assert.Contains("a" & vbCrLf, Encoding.UTF8.GetString(IO.File.ReadAllBytes(IO.Path.Combine(UiThread.WorkDir, Printer & ".prn"))))
     End Sub
 
 End Class
