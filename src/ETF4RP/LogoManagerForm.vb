@@ -130,8 +130,9 @@ Public Class LogoManagerForm
                 MessageBoxButtons.YesNo,
                 MessageBoxIcon.Question) = DialogResult.Yes Then RenameLogo(newFilename)
 
-        Catch
+        Catch ex As Exception
             ' Handle file save errors
+            MessageBox.Show("The logo could not be added or renamed: " & ex.Message)
         End Try
 
     End Sub
@@ -191,7 +192,7 @@ Public Class LogoManagerForm
                     If retryCount = 3 Then
                         ' With no new name and the delay flag, Windows deletes the file at the
                         ' next reboot.
-                        MoveFileEx(logoPath, Nothing, MOVEFILE_DELAY_UNTIL_REBOOT)
+                        If Not MoveFileEx(logoPath, Nothing, MOVEFILE_DELAY_UNTIL_REBOOT) Then MessageBox.Show("The logo could not be deleted.")
                     Else
                         Threading.Thread.Sleep(500)
                     End If
@@ -212,8 +213,9 @@ Public Class LogoManagerForm
             ReleaseImageResources()  ' Release image before renaming
             Dim selectedFile As String = lstLogos.SelectedItem.ToString()
             RenameLogo(selectedFile)
-        Catch
+        Catch ex As Exception
             ' Handle rename errors
+            MessageBox.Show("The logo could not be renamed: " & ex.Message)
         End Try
 
     End Sub
@@ -271,9 +273,16 @@ Public Class LogoManagerForm
                     Catch
                         If retryCount = 3 Then
                             ' On the last try the move falls back to copy then delete; any
-                            ' exception here reaches the caller's Try.
+                            ' exception here reaches the caller's Try. When the delete fails the
+                            ' copy is removed again, so the logo is not left twice.
                             File.Copy(oldPath, newPath)
-                            File.Delete(oldPath)
+                            Try
+                                File.Delete(oldPath)
+                            Catch
+                                File.Delete(newPath)
+                                Throw
+                            End Try
+                            LoadLogos()
                         Else
                             Threading.Thread.Sleep(500)
                         End If

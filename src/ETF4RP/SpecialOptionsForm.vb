@@ -87,6 +87,7 @@ Public Class SpecialOptionsForm
                 Dim filePath As String = parts(0)
                 ' Load the image if the file path exists
                 If IO.File.Exists(filePath) Then
+                    pBoxPic.Image?.Dispose() ' Releases the previous picture's file
                     pBoxPic.Image = Image.FromFile(filePath)
                     ' Display the logo name or file path
                     labelPicPath.Text = filePath
@@ -172,10 +173,11 @@ Public Class SpecialOptionsForm
             'Always regenerate the barcode picture.
             Dim optionsPart As String = textBox6LineText.Substring(4)
             Dim parts As String() = optionsPart.Split(New String() {", "}, StringSplitOptions.None)
-            ' Missing fields fall back to CODE_128, empty content and a 100% zoom.
+            ' Missing fields fall back to CODE_128, empty content and a 100% zoom. The zoom is the
+            ' last field, so content holding ", " is read back whole.
             Dim barcodeType As String = If(parts.Length >= 1, parts(0).Trim(), "CODE_128")
-            Dim barcodeContent As String = If(parts.Length >= 2, parts(1).Trim(), "")
-            Dim zoomLevel As String = If(parts.Length >= 3, parts(2).Trim(), "100")
+            Dim barcodeContent As String = If(parts.Length >= 2, String.Join(", ", parts, 1, Math.Max(1, parts.Length - 2)).Trim(), "")
+            Dim zoomLevel As String = If(parts.Length >= 3, parts(parts.Length - 1).Trim(), "100")
             cmbBCType.SelectedItem = barcodeType
             textBC.Text = barcodeContent
             zoomBC.Text = zoomLevel
@@ -187,7 +189,7 @@ Public Class SpecialOptionsForm
         If textBox6LineText.StartsWith("QC, ") Then
             rbQC.Checked = True
             Dim optionsPart As String = textBox6LineText.Substring(4)
-            Dim parts As String() = optionsPart.Split(","c)
+            Dim parts As String() = optionsPart.Split({","c}, 2)
             If parts.Length >= 2 Then
                 Dim eccType As String = parts(0).Trim()
                 ' The ECC text from the line is compared trimmed with each item. If nothing
@@ -321,6 +323,7 @@ Public Class SpecialOptionsForm
                 Dim filePath As String = parts(0)
                 ' Load the image if the file path exists
                 If IO.File.Exists(filePath) Then
+                    pBoxPic.Image?.Dispose() ' Releases the previous picture's file
                     pBoxPic.Image = Image.FromFile(filePath)
                     ' Display the logo name or file path
                     labelPicPath.Text = filePath
@@ -439,6 +442,7 @@ Public Class SpecialOptionsForm
                 Dim barcodeType As String = If(cmbBCType.SelectedItem?.ToString(), "CODE_128")
                 Dim barcodeBitmap As Bitmap = GenerateBarcode(barcodeType, textBC.Text)
                 If barcodeBitmap IsNot Nothing Then
+                    pBoxBC.Image?.Dispose() ' Frees the previous preview
                     pBoxBC.Image = barcodeBitmap
                 End If
             End If
@@ -495,10 +499,10 @@ Public Class SpecialOptionsForm
                     .PureBarcode = True
                 }
 
-                ' Code set A is forced only when the type text is exactly "CODE_128". A lower-case
-                ' name passes the parse but skips this hint.
+                ' Code set B (printable ASCII, lower case included) is forced only when the type
+                ' text is exactly "CODE_128". A lower-case name passes the parse but skips this hint.
                 If selectedTypeText = "CODE_128" Then
-                    options.Hints.Add(EncodeHintType.FORCE_CODE_SET, "A")
+                    options.Hints.Add(EncodeHintType.FORCE_CODE_SET, "B")
                 End If
 
                 writer.Options = options
@@ -524,6 +528,7 @@ Public Class SpecialOptionsForm
         Dim BarcodeHeightScale As Single = GetBarcodeHeightScale()
         Dim barcodeBitmap As Bitmap = GenerateBarcode(selectedType, barcodeData)
         If barcodeBitmap IsNot Nothing Then
+            pBoxBC.Image?.Dispose() ' Frees the previous preview
             pBoxBC.Image = barcodeBitmap
         End If
     End Sub
@@ -582,12 +587,13 @@ Public Class SpecialOptionsForm
     End Sub
 
     Private Sub AutoGenerateQRCode()
-        If rbQC.Checked AndAlso Not String.IsNullOrWhiteSpace(textQC.Text) Then
+        If rbQC.Checked AndAlso Not String.IsNullOrWhiteSpace(textQC.Text) AndAlso textQC.Text <> textQCPlaceholderText Then
             ' "M" is used when no ECC item is selected, matching the default used on load and on
             ' OK.
             Dim selectedECC As String = If(cmbQCECC.SelectedItem?.ToString(), "M")
             Dim qrBitmap As Bitmap = GenerateQRCode(textQC.Text, selectedECC)
             If qrBitmap IsNot Nothing Then
+                pBoxQC.Image?.Dispose() ' Frees the previous preview
                 pBoxQC.Image = qrBitmap
             End If
         End If
@@ -681,6 +687,7 @@ Public Class SpecialOptionsForm
         Dim openFileDialog As New OpenFileDialog()
         openFileDialog.Filter = "Image Files|*.jpg;*.jpeg;*.png;*.gif;*.bmp"
         If openFileDialog.ShowDialog() = DialogResult.OK Then
+            pBoxPic.Image?.Dispose() ' Releases the previous picture's file
             pBoxPic.Image = Image.FromFile(openFileDialog.FileName)
             ' ImageLocation is set alongside Image, keeping the chosen path on the picture box.
             pBoxPic.ImageLocation = openFileDialog.FileName
@@ -726,11 +733,11 @@ Public Class SpecialOptionsForm
             End If
         ElseIf rbBC.Checked Then
             Dim barcodeType As String = If(cmbBCType.SelectedItem?.ToString(), "CODE_128")
-            If String.IsNullOrEmpty(textBC.Text) Then
+            If String.IsNullOrEmpty(textBC.Text) OrElse textBC.Text = textBCPlaceholderText Then
                 selectedOption = "default"
             Else
                 ' The stored form is "BC, type, content, zoom" and is read back by splitting on ",
-                ' ". If the content itself contains ", ", only the part before it is reloaded as
+                ' ": the first field is the type, the last the zoom, and the ones between the
                 ' content.
                 selectedOption = $"BC, {barcodeType}, {textBC.Text}, {zoomBC.Text}"
             End If
@@ -744,8 +751,8 @@ Public Class SpecialOptionsForm
             If String.IsNullOrEmpty(textQC.Text) OrElse textQC.Text = textQCPlaceholderText Then
                 selectedOption = "default"
             Else
-                ' The stored form is "QC, ecc, content". The loader splits on every comma, so only
-                ' text up to the first comma in the content is reloaded.
+                ' The stored form is "QC, ecc, content". The loader splits at the first comma
+                ' only, so a comma in the content is reloaded with it.
                 selectedOption = "QC, " & selectedECC & ", " & textQC.Text
             End If
         Else
@@ -804,6 +811,7 @@ Public Class SpecialOptionsForm
     Private Sub HandleLogoSelected(sender As Object, logoPath As String)
         If IO.File.Exists(logoPath) Then
             labelPicPath.Text = logoPath
+            pBoxPic.Image?.Dispose() ' Releases the previous picture's file
             pBoxPic.Image = Image.FromFile(logoPath)
         End If
     End Sub

@@ -82,19 +82,20 @@ Public Class DialogTests
         OpenLine(3, Sub(f)
                         Dim options = DirectCast(f, SpecialOptionsForm)
                         options.rbBC.PerformClick()
-                        options.cmbBCType.SelectedItem = "EAN_8"
-                        options.textBC.Text = "12345670"
+                        options.cmbBCType.SelectedItem = "CODE_128"
+                        options.textBC.Text = "Shop, tel 5"
                         options.zoomBC.Text = "80"
                         options.btnOK.PerformClick()
                     End Sub)
+        Assert.Empty(UiThread.Messages)
         OpenLine(4, Sub(f)
                         Dim options = DirectCast(f, SpecialOptionsForm)
                         options.rbQC.PerformClick()
-                        options.textQC.Text = "Hello"
+                        options.textQC.Text = "Hello, world"
                         options.cmbQCECC.SelectedItem = "H"
                         options.btnOK.PerformClick()
                     End Sub)
-        Dim stored = {"LS, 1.5", "Pic, " & logo & ", 150", "BC, EAN_8, 12345670, 80", "QC, H, Hello", "default"}
+        Dim stored = {"LS, 1.5", "Pic, " & logo & ", 150", "BC, CODE_128, Shop, tel 5, 80", "QC, H, Hello, world", "default"}
         Assert.Equal(stored, SettingsLines())
 
         ' Opened again, each window shows the stored option; OK keeps it as it was.
@@ -109,7 +110,7 @@ Public Class DialogTests
                                options.btnOK.PerformClick()
                            End Sub)
         Next
-        Assert.Equal({"1.5", logo & " 150", "EAN_8 12345670 80", "H Hello"}, shown)
+        Assert.Equal({"1.5", logo & " 150", "CODE_128 Shop, tel 5 80", "H Hello, world"}, shown)
         Assert.Equal(stored, SettingsLines())
     End Sub
 
@@ -130,6 +131,7 @@ Public Class DialogTests
                         UiThread.Raise(options.zoomBC, "OnKeyPress", key)
                         Assert.True(key.Handled)
                         options.textBC.Text = ""
+                        UiThread.Raise(options.textBC, "OnLostFocus", EventArgs.Empty)
                         options.btnOK.PerformClick()
                     End Sub)
         Assert.Contains("Only digits allowed", UiThread.Messages)
@@ -158,13 +160,22 @@ Public Class DialogTests
         Assert.Equal({"photo.png", "photo_1.png"}, IO.Directory.GetFiles(folder).Select(Function(p) IO.Path.GetFileName(p)).OrderBy(Function(n) n))
         Assert.Equal(Imaging.ImageFormat.Png.Guid, Image.FromFile(IO.Path.Combine(folder, "photo.png")).RawFormat.Guid)
 
-        UiThread.Run(Sub()
-                         list.SelectedItem = "photo_1.png"
-                         UiThread.Find(Of Button)(library, "btnRename").PerformClick()
-                     End Sub, dialog:=Sub(f)
-                                          f.Controls.OfType(Of TextBox)().Single().Text = "shop"
-                                          f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
-                                      End Sub)
+        Dim broken = IO.Path.Combine(UiThread.WorkDir, "broken.png")
+        IO.File.WriteAllText(broken, "not a picture")
+        UiThread.Run(Sub() UiThread.Find(Of Button)(library, "btnAdd").PerformClick(), dialog:=Sub(f) ChooseFile(f, broken))
+        Assert.StartsWith("The logo could not be added", UiThread.Messages.Single())
+
+        Dim renameToShop As Action(Of Form) = Sub(f)
+                                                  f.Controls.OfType(Of TextBox)().Single().Text = "shop"
+                                                  f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                              End Sub
+        For Each name In {"photo_1.png", "photo.png"}
+            UiThread.Run(Sub()
+                             list.SelectedItem = name
+                             UiThread.Find(Of Button)(library, "btnRename").PerformClick()
+                         End Sub, dialog:=renameToShop)
+        Next
+        Assert.StartsWith("The logo could not be renamed", UiThread.Messages.Single())
         UiThread.Run(Sub()
                          list.SelectedItem = "photo.png"
                          UiThread.Find(Of Button)(library, "btnDelete").PerformClick()
