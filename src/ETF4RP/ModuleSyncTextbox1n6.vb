@@ -25,7 +25,7 @@ Module ModuleSyncTextbox1n6
     End Function
 
     <DllImport("user32.dll", CharSet:=CharSet.Auto)>
-    Private Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
+    Friend Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     End Function
 
 #End Region
