@@ -153,7 +153,9 @@ Public Module Module1
             trimmedLines(i) = sb.ToString()
         Next
 
-        Form1.TextBox1.Lines = trimmedLines
+        ' Joined with CR LF as the Lines setter does on Windows; Mono's Lines setter drops a last
+        ' empty line, and with it that line's setting row.
+        Form1.TextBox1.Text = String.Join(vbCrLf, trimmedLines)
     End Sub
 
     ''' <summary>

@@ -89,7 +89,7 @@ Public Class PrintTests
 
     <Fact>
     Public Sub QrBarcodeAndPictureRowsPrintRasterImages()
-        Assert.Equal("Hello, receipt", Decode(Raster(Print("", "QC, H, Hello, receipt"))))
+        Assert.Equal("Hello, receipt", Decode(Raster(Print("Total" & vbCrLf, "default" & vbCrLf & "QC, H, Hello, receipt"))))
         Assert.Equal("Shop, tel 5", Decode(Raster(Print("", "BC, CODE_128, Shop, tel 5, 100"))))
 
         Dim picture = IO.Path.Combine(UiThread.WorkDir, "logo.png")
