@@ -63,8 +63,8 @@ Partial Class Form1
         Me.tbMarginLeft = New System.Windows.Forms.TextBox()
         Me.tbMarginBottom = New System.Windows.Forms.TextBox()
         Me.chkBoxCutPaper = New System.Windows.Forms.CheckBox()
-        Me.validationTimerTB3 = New System.Windows.Forms.Timer(Me.components)
-        Me.validationTimerTB4 = New System.Windows.Forms.Timer(Me.components)
+        Me.validationTimerMarginBottom = New System.Windows.Forms.Timer(Me.components)
+        Me.validationTimerMarginTop = New System.Windows.Forms.Timer(Me.components)
         Me.btnHelp = New System.Windows.Forms.Button()
         Me.ctxHelp = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
@@ -517,13 +517,13 @@ Partial Class Form1
         Me.ToolTip1.SetToolTip(Me.chkBoxCutPaper, "Select if paper is cut after printing")
         Me.chkBoxCutPaper.UseVisualStyleBackColor = True
         '
-        'validationTimerTB3
+        'validationTimerMarginBottom
         '
-        Me.validationTimerTB3.Interval = 1200
+        Me.validationTimerMarginBottom.Interval = 1200
         '
-        'validationTimerTB4
+        'validationTimerMarginTop
         '
-        Me.validationTimerTB4.Interval = 1200
+        Me.validationTimerMarginTop.Interval = 1200
         '
         'btnHelp
         '
@@ -778,8 +778,8 @@ Partial Class Form1
     Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents ImageListToolbar As System.Windows.Forms.ImageList
-    Friend WithEvents validationTimerTB3 As System.Windows.Forms.Timer
-    Friend WithEvents validationTimerTB4 As System.Windows.Forms.Timer
+    Friend WithEvents validationTimerMarginBottom As System.Windows.Forms.Timer
+    Friend WithEvents validationTimerMarginTop As System.Windows.Forms.Timer
     Friend WithEvents btnHelp As System.Windows.Forms.Button
     Friend WithEvents ctxHelp As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip

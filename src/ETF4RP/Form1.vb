@@ -493,20 +493,20 @@ Public Class Form1
     ''' validated on every keystroke.
     ''' </summary>
     Private Sub tbMarginBottom_TextChanged(sender As Object, e As EventArgs) Handles tbMarginBottom.TextChanged
-        validationTimerTB3.Stop()
-        validationTimerTB3.Start()
+        validationTimerMarginBottom.Stop()
+        validationTimerMarginBottom.Start()
     End Sub
-    Private Sub ValidateAfterDelayTB3() Handles validationTimerTB3.Tick
+    Private Sub ValidateAfterDelayMarginBottom() Handles validationTimerMarginBottom.Tick
         ' Stopping makes the timer one-shot, so validation runs once per pause in typing.
-        validationTimerTB3.Stop() ' Prevents further validation during processing
+        validationTimerMarginBottom.Stop() ' Prevents further validation during processing
         ValidateBottomMargin(tbMarginBottom)
     End Sub
     Private Sub tbMarginTop_TextChanged(sender As Object, e As EventArgs) Handles tbMarginTop.TextChanged
-        validationTimerTB4.Stop()
-        validationTimerTB4.Start()
+        validationTimerMarginTop.Stop()
+        validationTimerMarginTop.Start()
     End Sub
-    Private Sub ValidateAfterDelayTB4() Handles validationTimerTB4.Tick
-        validationTimerTB4.Stop() ' Prevents further validation during processing
+    Private Sub ValidateAfterDelayMarginTop() Handles validationTimerMarginTop.Tick
+        validationTimerMarginTop.Stop() ' Prevents further validation during processing
         ValidateTopMargin(tbMarginTop)
     End Sub
 
