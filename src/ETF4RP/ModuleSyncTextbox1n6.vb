@@ -43,25 +43,25 @@ Module ModuleSyncTextbox1n6
     ''' tb1, and a sender that is not a TextBox does nothing.
     ''' </summary>
     Public Sub SyncScroll(ByVal sender As Object, ByVal e As EventArgs, ByVal form As Form, ByVal tb1 As TextBox, ByVal tb6 As TextBox, ByVal linePanel As Panel, ByVal lineNumberPanel As Panel)
-        Dim mSB As TextBox = TryCast(sender, TextBox)
-        If Not mSB Is Nothing Then
-            Dim mTB As TextBox = If(mSB Is tb1, tb6, tb1)
-            Dim mPos As Integer
+        Dim sourceBox As TextBox = TryCast(sender, TextBox)
+        If Not sourceBox Is Nothing Then
+            Dim targetBox As TextBox = If(sourceBox Is tb1, tb6, tb1)
+            Dim scrollPos As Integer
 
-            mPos = GetScrollPos(mSB.Handle, SB_VERT)
+            scrollPos = GetScrollPos(sourceBox.Handle, SB_VERT)
             ' SetScrollPos moves only the bar; the WM_VSCROLL that follows makes the box scroll
             ' its text to match.
-            SetScrollPos(mTB.Handle, SB_VERT, mPos, True)
+            SetScrollPos(targetBox.Handle, SB_VERT, scrollPos, True)
             ' wParam carries SB_THUMBPOSITION in the low word and the position in the high word,
             ' so position 12 gives &HC0004.
-            SendMessage(mTB.Handle, WM_VSCROLL, SB_THUMBPOSITION Or mPos << 16, 0)
+            SendMessage(targetBox.Handle, WM_VSCROLL, SB_THUMBPOSITION Or scrollPos << 16, 0)
 
-            mPos = GetScrollPos(mSB.Handle, SB_HORZ)
-            SetScrollPos(mTB.Handle, SB_HORZ, mPos, True)
-            SendMessage(mTB.Handle, WM_HSCROLL, SB_THUMBPOSITION Or mPos << 16, 0)
+            scrollPos = GetScrollPos(sourceBox.Handle, SB_HORZ)
+            SetScrollPos(targetBox.Handle, SB_HORZ, scrollPos, True)
+            SendMessage(targetBox.Handle, WM_HSCROLL, SB_THUMBPOSITION Or scrollPos << 16, 0)
 
             ' Update current line if in a TextBox
-            UpdateLinePosition(mSB.PointToClient(Control.MousePosition), form, mSB, linePanel, lineNumberPanel)
+            UpdateLinePosition(sourceBox.PointToClient(Control.MousePosition), form, sourceBox, linePanel, lineNumberPanel)
         End If
     End Sub
 
