@@ -358,11 +358,11 @@ Public Class SpecialOptionsForm
 
     Private Sub textBC_LostFocus(sender As Object, e As EventArgs) Handles textBC.LostFocus
         If String.IsNullOrWhiteSpace(textBC.Text) Then
-            ApplyPlaceholder()
+            ApplyBCPlaceholder()
         End If
     End Sub
 
-    Private Sub ApplyPlaceholder()
+    Private Sub ApplyBCPlaceholder()
         textBC.Text = textBCPlaceholderText
         textBC.ForeColor = Color.Gray
         textBC.Tag = "PLACEHOLDER"
@@ -376,7 +376,7 @@ Public Class SpecialOptionsForm
         textBC.Width = panelRight.Width - 30 ' Adjust width for padding
         ' The placeholder is applied before the default barcode type is chosen below. The check at
         ' that point therefore sees placeholder text and picks CODE_128 or the first type.
-        ApplyPlaceholder()
+        ApplyBCPlaceholder()
 
         ' Configure and add the height label
         labelZoom.Visible = True
@@ -427,7 +427,7 @@ Public Class SpecialOptionsForm
         ' Add controls to panelRight
         panelRight.Controls.AddRange({textBC, labelZoom, zoomBC, cmbBCType, pBoxBC})
 
-        ' ▶▶ Populate the barcode controls if text exists on "BC, " line.
+        ' Populate the barcode controls if text exists on "BC, " line.
         LoadBCFromTextBox6LineText()
         AutoGenerateBarcode()
     End Sub
@@ -581,7 +581,7 @@ Public Class SpecialOptionsForm
         panelRight.Controls.Add(cmbQCECC)
         panelRight.Controls.Add(pBoxQC)
 
-        ' ▶▶ Populate the panel from textBox6 as soon as it is shown
+        ' Populate the panel from textBox6 as soon as it is shown
         LoadQCFromTextBox6LineText()
         AutoGenerateQRCode()
     End Sub
