@@ -185,7 +185,7 @@ Public Module Module1
         Dim lineHeightByte As Byte = CByte(lineHeight * 10)
 
         ' Epson ESC/POS command for setting line height (ESC 3 n)
-        Dim lfByte As Byte = CByte(0)
+        Dim lfByte As Byte = 0
 
         ' Construct the full ESC 3 command
         Dim lineHeightCommand As Byte() = New Byte() {&H1B, &H33, lineHeightByte, lfByte}
@@ -350,12 +350,12 @@ Public Module Module1
                         ' Only a row reading exactly "default", untrimmed and case-sensitive,
                         ' takes both dropdown values. Other rows are split on commas; QR and barcode
                         ' data are joined back, so only they can themselves contain a comma.
-                        Dim fontno As String = fontLines(row)
+                        Dim fontLine As String = fontLines(row)
 
                         ' Initialize with default values from dropdowns if not provided in the Textbox6
-                        Dim parameters As String() = If(fontno = "default",
+                        Dim parameters As String() = If(fontLine = "default",
                             {Form1.CmbFontFamily.Text, Form1.CmdFontWeight.Text},
-                            fontno.Split(","c))
+                            fontLine.Split(","c))
 
                         ' Ensure parameters length is at least 1
                         If parameters.Length >= 1 Then
