@@ -704,12 +704,12 @@ Public Class SpecialOptionsForm
     End Sub
 
     Public Sub UpdateTextBox6Line(ByVal lineNumber As Integer, ByVal newData As String)
-        Dim lines() As String = Form1.TextBox6.Lines()
+        Dim lines() As String = Form1.TextBox6.Lines
         ' Indexes are 0-based here, unlike textBox6LineNumber.
         If lineNumber >= 0 AndAlso lineNumber < lines.Length Then
             lines(lineNumber) = newData
             ' Assigning Lines replaces the whole text of TextBox6, not just the one line.
-            Form1.TextBox6.Lines() = lines
+            Form1.TextBox6.Lines = lines
         End If
     End Sub
 
